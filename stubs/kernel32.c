@@ -1,6 +1,6 @@
-/* Stand-in for kernel32.dll, which has no place here: only GetPrivateProfileStringA, the one
-   call that sollabexADC.vb declares from it. Mono loads it as kernel32.dll when it is built as
-   libkernel32.so on LD_LIBRARY_PATH (see README). */
+/* Stand-in for kernel32.dll, which this machine lacks: only GetPrivateProfileStringA, the one
+   call that sollabexADC.vb declares from it. Mono's config maps kernel32.dll to the program
+   itself, so built as libkernel32.so and loaded with LD_PRELOAD it is found (see README). */
 #include <ctype.h>
 #include <stdio.h>
 #include <string.h>
