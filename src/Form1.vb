@@ -20,7 +20,8 @@ Public Class Form1
         Dim sollabex As New sollabexADC
         Dim CCDir As String = sollabex.GetStartCashDirectory
         lblDir.Text = CCDir
-        For Each AssemblyDir As String In sollabex.GetCashDirectories(CCDir)
+        ' A machine that never downloaded an assembly has no cache folder, and so no rows.
+        For Each AssemblyDir As String In If(IO.Directory.Exists(CCDir), sollabex.GetCashDirectories(CCDir), New String() {})
             ' Entry paths begin with CCDir, so the row label is the remainder, e.g. "\ab\cd".
             Dim li As ListViewItem = lv.Items.Add(AssemblyDir.Substring(CCDir.Length))
             With sollabex.GetCachedAssemblyInfo(AssemblyDir)

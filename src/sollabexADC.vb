@@ -14,6 +14,7 @@ Public Class sollabexADC
     ''' Returns the first entry folder holding the named file, or Nothing when none does.
     ''' </summary>
     Public Function GetCashDirectory(ByVal AssemblyFile As String) As String
+        If Not Directory.Exists(GetStartCashDirectory()) Then Return Nothing
         Dim CashDirectories() As String = GetCashDirectories(GetStartCashDirectory())
         For Each s As String In CashDirectories
             If File.Exists(Path.Combine(s, AssemblyFile)) Then

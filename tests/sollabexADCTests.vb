@@ -32,6 +32,12 @@ Public Class sollabexADCTests
 
     <Fact>
     Public Sub MainWindowListsOneRowPerEntryInColumnOrder()
+        Using form As New Form1
+            form.Show()
+            Assert.False(form.IsDisposed, "no cache folder yet")
+            Assert.Equal(0, CType(form.Controls("lv"), ListView).Items.Count)
+        End Using
+
         Dim entries() As String = {AddEntry("x/first"), AddEntry("y/second")}
         Using form As New Form1
             form.Show()
@@ -50,6 +56,7 @@ Public Class sollabexADCTests
 
     <Fact>
     Public Sub GetCashDirectoryFindsTheEntryHoldingAFile()
+        Assert.Null(Sollabex.GetCashDirectory("Found.dll"))
         AddEntry("a")
         Dim holder As String = AddEntry("b")
         File.WriteAllText(Path.Combine(holder, "Found.dll"), "")
