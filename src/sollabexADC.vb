@@ -38,8 +38,7 @@ Public Class sollabexADC
     End Function
 
     Public Function GetCachedAssemblyInfo(ByVal localCacheDirectory As String) As CachedAssemblyInfo
-        Dim _CachedAssemblyInfo As New CachedAssemblyInfo(localCacheDirectory)
-        Return _CachedAssemblyInfo
+        Return New CachedAssemblyInfo(localCacheDirectory)
     End Function
 
     Public Function DeleteCachedAssembly(ByVal asm As CachedAssemblyInfo)
