@@ -15,8 +15,7 @@ Public Class sollabexADC
     ''' </summary>
     Public Function GetCashDirectory(ByVal AssemblyFile As String) As String
         If Not Directory.Exists(GetStartCashDirectory()) Then Return Nothing
-        Dim CashDirectories() As String = GetCashDirectories(GetStartCashDirectory())
-        For Each s As String In CashDirectories
+        For Each s As String In GetCashDirectories(GetStartCashDirectory())
             If File.Exists(Path.Combine(s, AssemblyFile)) Then
                 Return s
             End If
