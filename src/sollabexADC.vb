@@ -63,7 +63,7 @@ Public Class sollabexADC
             Me.LocalCacheDirectory = cacheDirectory
             Me.URL = GetString("AssemblyInfo", "URL", "", iniFile)
             Me.MVID = GetString("AssemblyInfo", "MVID", "", iniFile)
-            Dim fullname As Object = GetString("AssemblyInfo", "DisplayName", "", iniFile)
+            Dim fullname As String = GetString("AssemblyInfo", "DisplayName", "", iniFile)
             Try
                 Dim s() As String = Split(fullname, ",")
                 Me.DisplayName = s(0)
